@@ -11,6 +11,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class insurance_billview_aspx
         Inherits Global.BillView
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' Set only after the resource text and the file dependency list have been read. Later

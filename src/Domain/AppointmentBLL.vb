@@ -1,0 +1,6 @@
+Namespace Cylaza.Mediware.CAS.Domain
+
+    Public Class AppointmentBLL
+    End Class
+
+End Namespace
