@@ -191,6 +191,7 @@ Partial Public Class BillView
                         ' LoadGrid builds from the check boxes.
                         sModules = sModuleType.Split(CChar("~"))
                         If sModules(0) <> "All" Then
+                            sModule = sModuleType
                             For i = 0 To sModules.Length - 1
                                 If sModules(i) <> "O" Then
                                     RunScript("LoadCheckBox('lblOP');", True)
@@ -408,8 +409,11 @@ Partial Public Class BillView
             Response.Write("<table><tr><td colspan='15' ><br><span style='color:Purple;'>Date and Time : " + Format(DateTime.Now, "MMM d yyyy dddd HH:mm:ss") + "</span></td></tr></table>")
             Response.Write("<table><tr><td colspan='15' ><span style='color:Purple;'>Printed User : " & Session("UserName") & "</span></td></tr></table>")
             Response.Write("<table><tr><td colspan='15' ><span style='color:Purple;'></span></td></tr></table>")
-            ' This ends the request so no page markup follows the file content.
-            Response.End()
+            ' Response.End() would abort the thread inside this Try, so the file is sent here and
+            ' the page markup rendered after it is suppressed.
+            Response.Flush()
+            Response.SuppressContent = True
+            Context.ApplicationInstance.CompleteRequest()
 
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
@@ -444,7 +448,9 @@ Partial Public Class BillView
             Response.Write("<table><tr><td colspan='15' ><br><span style='color:Purple;'>Date and Time : " + Format(DateTime.Now, "MMM d yyyy dddd HH:mm:ss") + "</span></td></tr></table>")
             Response.Write("<table><tr><td colspan='15' ><span style='color:Purple;'>Printed User : " & Session("UserName") & "</span></td></tr></table>")
             Response.Write("<table><tr><td colspan='15' ><span style='color:Purple;'></span></td></tr></table>")
-            Response.End()
+            Response.Flush()
+            Response.SuppressContent = True
+            Context.ApplicationInstance.CompleteRequest()
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
