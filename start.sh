@@ -31,6 +31,7 @@ sed -i -E "s/Port=[0-9]+;/Port=$PG_PORT;/" "$ROOT/src/web.config"
 nohup fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:$FCGI_PORT > "$RUN_DIR/fastcgi.log" 2>&1 &
 echo $! > "$RUN_DIR/fastcgi.pid"
 cat > "$RUN_DIR/nginx.conf" <<CONF
+user root;
 pid $RUN_DIR/nginx.pid;
 error_log $RUN_DIR/nginx-error.log;
 events {}
