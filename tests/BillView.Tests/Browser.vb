@@ -1,3 +1,4 @@
+Imports System.Globalization
 Imports System.Net
 Imports System.Net.Http
 Imports System.Text.RegularExpressions
@@ -80,6 +81,11 @@ Public Class Browser
     Public Function Search(ByVal fromDate As String, ByVal toDate As String, ParamArray changes As String()) As String
         PostBack({"__EVENTTARGET", "btnSearch", "txtFDate", fromDate, "txtTDate", toDate}.Concat(changes).ToArray())
         Return Html
+    End Function
+
+    ''' <summary>A date as the page writes it, dd/MM/yyyy.</summary>
+    Public Shared Function Day(ByVal d As Date) As String
+        Return d.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
     End Function
 
     Private Shared Function Attr(ByVal tag As String, ByVal name As String) As String

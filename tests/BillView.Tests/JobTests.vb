@@ -1,4 +1,3 @@
-Imports System.Globalization
 Imports System.Net
 Imports System.Net.Http
 Imports System.Text
@@ -6,10 +5,6 @@ Imports System.Text.RegularExpressions
 
 ''' <summary>The page's jobs: search, open from Patient Search, clear, exports and the page method.</summary>
 Public Class JobTests
-
-    Private Shared Function Day(ByVal d As Date) As String
-        Return d.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
-    End Function
 
     ''' <summary>Bills of 2001 around the range 10/03/2001 to 11/03/2001, both whole days.</summary>
     Private Shared Sub AddSearchBills()
@@ -74,8 +69,8 @@ Public Class JobTests
         Dim b As Browser = Browser.SignedIn(FromPatientSearch & "O~P&FilType=M&SrchVal=3")
         Assert.Equal("ZB00000001", b.Fields()("txtSearchPatientID"))
         Assert.Contains("$('#txtSearchPatientID').val('ZB00000001');$('#txtSearchPatientID').attr('readonly',true);", b.Html)
-        Assert.Equal(Day(Date.Now.AddMonths(-3)), b.Fields()("txtFDate"))
-        Assert.Equal(Day(Date.Today), b.Fields()("txtTDate"))
+        Assert.Equal(Browser.Day(Date.Now.AddMonths(-3)), b.Fields()("txtFDate"))
+        Assert.Equal(Browser.Day(Date.Today), b.Fields()("txtTDate"))
         Assert.Equal({"TP1", "TP2"}, b.BillNumbers())
     End Sub
 
@@ -83,10 +78,10 @@ Public Class JobTests
     Public Sub OpenFromPatientSearchMovesTheRangeByDaysOrYears()
         AddPatientSearchBills()
         Dim b As Browser = Browser.SignedIn(FromPatientSearch & "All&FilType=D&SrchVal=50")
-        Assert.Equal(Day(Date.Now.AddDays(-50)), b.Fields()("txtFDate"))
+        Assert.Equal(Browser.Day(Date.Now.AddDays(-50)), b.Fields()("txtFDate"))
         Assert.Equal({"TP1", "TP3", "TP2"}, b.BillNumbers())
         b.Open(FromPatientSearch & "All&FilType=Y&SrchVal=1")
-        Assert.Equal(Day(Date.Now.AddYears(-1)), b.Fields()("txtFDate"))
+        Assert.Equal(Browser.Day(Date.Now.AddYears(-1)), b.Fields()("txtFDate"))
         Assert.Equal({"TP4", "TP1", "TP3", "TP2"}, b.BillNumbers())
     End Sub
 
@@ -107,8 +102,8 @@ Public Class JobTests
 
         b.Open(FromPatientSearch & "All&FilType=M&SrchVal=3")
         b.PostBack("__EVENTTARGET", "btnClear")
-        Assert.Equal(Day(Date.Now.AddYears(-1)), b.Fields()("txtFDate"))
-        Assert.Equal(Day(Date.Today), b.Fields()("txtTDate"))
+        Assert.Equal(Browser.Day(Date.Now.AddYears(-1)), b.Fields()("txtFDate"))
+        Assert.Equal(Browser.Day(Date.Today), b.Fields()("txtTDate"))
         Assert.Equal("", b.Fields()("txtSearchPatientID"))
         Assert.Contains("$(document).ready(function() {   Clear();});", b.Html)
     End Sub

@@ -1,14 +1,9 @@
-Imports System.Globalization
 Imports System.Net
 Imports System.Net.Http
 Imports System.Text.RegularExpressions
 
 ''' <summary>Sign-in, the page's start and its rendered markup.</summary>
 Public Class SiteTests
-
-    Private Shared Function Day(ByVal d As Date) As String
-        Return d.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
-    End Function
 
     <Fact>
     Public Sub SignInIsAskedForThenThePageOpensWithItsDefaults()
@@ -27,8 +22,8 @@ Public Class SiteTests
         Assert.Equal(Browser.PagePath, response.Headers.Location.OriginalString)
         b.Open(Browser.PagePath)
         Dim f As Dictionary(Of String, String) = b.Fields()
-        Assert.Equal(Day(Date.Today.AddDays(-1)), f("txtFDate"))
-        Assert.Equal(Day(Date.Today), f("txtTDate"))
+        Assert.Equal(Browser.Day(Date.Today.AddDays(-1)), f("txtFDate"))
+        Assert.Equal(Browser.Day(Date.Today), f("txtTDate"))
         Assert.Equal("", f("txtSearchPatientID"))
         For Each box As String In {"chkOP", "chkIP", "chkPhar", "chkBill"}
             Assert.Equal("on", f(box))
