@@ -192,21 +192,18 @@ Partial Public Class BillView
                         sModules = sModuleType.Split(CChar("~"))
                         If sModules(0) <> "All" Then
                             sModule = sModuleType
-                            For i = 0 To sModules.Length - 1
-                                If sModules(i) <> "O" Then
-                                    RunScript("LoadCheckBox('lblOP');", True)
-                                End If
-                                If sModules(i) <> "I" Then
-                                    RunScript("LoadCheckBox('lblIP');", True)
-                                End If
-                                If sModules(i) <> "P" Then
-                                    RunScript("LoadCheckBox('lblPhar');", True)
-                                End If
-                                If sModules(i) <> "B" Then
-                                    RunScript("LoadCheckBox('lblBill');", True)
-                                End If
-
-                            Next
+                            If Array.IndexOf(sModules, "O") < 0 Then
+                                RunScript("LoadCheckBox('lblOP');", True)
+                            End If
+                            If Array.IndexOf(sModules, "I") < 0 Then
+                                RunScript("LoadCheckBox('lblIP');", True)
+                            End If
+                            If Array.IndexOf(sModules, "P") < 0 Then
+                                RunScript("LoadCheckBox('lblPhar');", True)
+                            End If
+                            If Array.IndexOf(sModules, "B") < 0 Then
+                                RunScript("LoadCheckBox('lblBill');", True)
+                            End If
 
                         Else
                             sModule = "All"

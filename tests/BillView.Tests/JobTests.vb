@@ -72,6 +72,8 @@ Public Class JobTests
         Assert.Equal(Browser.Day(Date.Now.AddMonths(-3)), b.Fields()("txtFDate"))
         Assert.Equal(Browser.Day(Date.Today), b.Fields()("txtTDate"))
         Assert.Equal({"TP1", "TP2"}, b.BillNumbers())
+        ' Only the boxes of modules not passed in are unchecked, each once.
+        Assert.Equal({0, 1, 0, 1}, {"lblOP", "lblIP", "lblPhar", "lblBill"}.Select(Function(l) Regex.Matches(b.Html, "LoadCheckBox\('" & l & "'\)").Count).ToArray())
     End Sub
 
     <Fact>
