@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Builds the site and starts it on 127.0.0.1: its own PostgreSQL cluster, fastcgi-mono-server4
 # and nginx. PORT (web, default 8080), PG_PORT (default 5433), FCGI_PORT (default 9001) and
-# RUN_DIR (scratch folder, default /tmp/billview) can be set. Stop it with stop.sh.
+# RUN_DIR (scratch folder, default /tmp/billview) can be set, and SITE_LANG, the locale Mono runs the
+# site under (default LANG). Stop it with stop.sh.
 set -euo pipefail
 ROOT=$(cd "$(dirname "$0")" && pwd)
 PORT=${PORT:-8080}
@@ -28,7 +29,7 @@ su postgres -c "$PG_BIN/pg_ctl -D '$RUN_DIR/pg/data' -l '$RUN_DIR/pg/server.log'
 sed -i -E "s/Port=[0-9]+;/Port=$PG_PORT;/" "$ROOT/src/web.config"
 
 # ASP.NET on Mono, behind nginx.
-nohup fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:$FCGI_PORT > "$RUN_DIR/fastcgi.log" 2>&1 &
+LANG=${SITE_LANG:-${LANG:-}} nohup fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:$FCGI_PORT > "$RUN_DIR/fastcgi.log" 2>&1 &
 echo $! > "$RUN_DIR/fastcgi.pid"
 cat > "$RUN_DIR/nginx.conf" <<CONF
 user root;

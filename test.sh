@@ -16,7 +16,8 @@ fi
 # The tests are built before the site starts: a later build of App.dll would restart the site.
 dotnet build "$ROOT/tests/BillView.Tests" -nologo -v:q
 trap 'bash "$ROOT/stop.sh"' EXIT
-bash "$ROOT/start.sh"
+# The site runs under a locale that writes decimals with a comma, as a server may.
+SITE_LANG=pt_BR.UTF-8 bash "$ROOT/start.sh"
 set +e
 dotnet test "$ROOT/tests/BillView.Tests" --no-build 2>&1 | tee "${RUN_DIR:-/tmp/billview}/test.log"
 status=${PIPESTATUS[0]}

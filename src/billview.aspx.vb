@@ -174,8 +174,8 @@ Partial Public Class BillView
                         sPtno = Request("pt_no").Trim()
                         sType = Request("FilType").Trim()
                         ' A missing or non-integer SrchVal, or a missing pt_no, FilType or
-                        ' ModuleType, throws here. The Catch at the end logs it and no grid is
-                        ' built.
+                        ' ModuleType, throws here. The Catch at the end logs it, clears the grid
+                        ' and shows an error.
                         iSelDate = CInt(Request("SrchVal").Trim())
                         sModuleType = Request("ModuleType").Trim()
                         Dim obj As PatientBLL
@@ -339,15 +339,15 @@ Partial Public Class BillView
                     sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("DOC_NAME")) = True, "", HttpUtility.HtmlEncode(StrConv(CType(dt.Rows(i).Item("DOC_NAME").ToString(), String), VbStrConv.ProperCase))) & "</td>")
                     sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("CUC_NAME")) = True, "", HttpUtility.HtmlEncode(StrConv(CType(dt.Rows(i).Item("CUC_NAME").ToString(), String), VbStrConv.ProperCase))) & "</td>")
                     sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("INC_DESC")) = True, "", HttpUtility.HtmlEncode(StrConv(CType(dt.Rows(i).Item("INC_DESC").ToString(), String), VbStrConv.ProperCase))) & "</td>")
-                    ' Val reads the text with "." as the decimal point whatever the culture, and
-                    ' stops at the first character it cannot parse. FormatNumber then applies
+                    ' Val reads the text with "." as the decimal point whatever the culture, so the
+                    ' amount is written with the invariant culture. FormatNumber then applies
                     ' iHosDec digits.
-                    sb.AppendLine("<td  style='text-align:right;' >" & IIf(IsDBNull(dt.Rows(i).Item("OPN_GROSS")) = True, "", FormatNumber(Val(dt.Rows(i).Item("OPN_GROSS").ToString()), iHosDec)) & "</td>")
-                    sb.AppendLine("<td  style='text-align:right;'  >" & IIf(IsDBNull(dt.Rows(i).Item("OPN_DISCOUNT")) = True, "", FormatNumber(Val(dt.Rows(i).Item("OPN_DISCOUNT").ToString()), iHosDec)) & "</td>")
-                    sb.AppendLine("<td  style='text-align:right;'  >" & IIf(IsDBNull(dt.Rows(i).Item("CREDIT")) = True, "", FormatNumber(Val(dt.Rows(i).Item("CREDIT").ToString()), iHosDec)) & "</td>")
-                    sb.AppendLine("<td  style='text-align:right;'  >" & IIf(IsDBNull(dt.Rows(i).Item("RPN_PTPAYABLE")) = True, "", FormatNumber(Val(dt.Rows(i).Item("RPN_PTPAYABLE").ToString()), iHosDec)) & "</td>")
-                    sb.AppendLine("<td  style='text-align:right;'  >" & IIf(IsDBNull(dt.Rows(i).Item("DUEAMT")) = True, "", FormatNumber(Val(dt.Rows(i).Item("DUEAMT").ToString()), iHosDec)) & "</td>")
-                    sb.AppendLine("<td  style='text-align:right;'  >" & IIf(IsDBNull(dt.Rows(i).Item("RECEIVE")) = True, "", FormatNumber(Val(dt.Rows(i).Item("RECEIVE").ToString()), iHosDec)) & "</td>")
+                    sb.AppendLine("<td  style='text-align:right;' >" & IIf(IsDBNull(dt.Rows(i).Item("OPN_GROSS")) = True, "", FormatNumber(Val(Convert.ToString(dt.Rows(i).Item("OPN_GROSS"), CultureInfo.InvariantCulture)), iHosDec)) & "</td>")
+                    sb.AppendLine("<td  style='text-align:right;'  >" & IIf(IsDBNull(dt.Rows(i).Item("OPN_DISCOUNT")) = True, "", FormatNumber(Val(Convert.ToString(dt.Rows(i).Item("OPN_DISCOUNT"), CultureInfo.InvariantCulture)), iHosDec)) & "</td>")
+                    sb.AppendLine("<td  style='text-align:right;'  >" & IIf(IsDBNull(dt.Rows(i).Item("CREDIT")) = True, "", FormatNumber(Val(Convert.ToString(dt.Rows(i).Item("CREDIT"), CultureInfo.InvariantCulture)), iHosDec)) & "</td>")
+                    sb.AppendLine("<td  style='text-align:right;'  >" & IIf(IsDBNull(dt.Rows(i).Item("RPN_PTPAYABLE")) = True, "", FormatNumber(Val(Convert.ToString(dt.Rows(i).Item("RPN_PTPAYABLE"), CultureInfo.InvariantCulture)), iHosDec)) & "</td>")
+                    sb.AppendLine("<td  style='text-align:right;'  >" & IIf(IsDBNull(dt.Rows(i).Item("DUEAMT")) = True, "", FormatNumber(Val(Convert.ToString(dt.Rows(i).Item("DUEAMT"), CultureInfo.InvariantCulture)), iHosDec)) & "</td>")
+                    sb.AppendLine("<td  style='text-align:right;'  >" & IIf(IsDBNull(dt.Rows(i).Item("RECEIVE")) = True, "", FormatNumber(Val(Convert.ToString(dt.Rows(i).Item("RECEIVE"), CultureInfo.InvariantCulture)), iHosDec)) & "</td>")
                     sb.AppendLine("</tr>")
                 Next
                 sb.AppendLine("    </tbody>")
@@ -367,6 +367,9 @@ Partial Public Class BillView
             End If
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+            divPatientGrid.InnerHtml = ""
+            ViewState("divData") = Nothing
+            _genFun.RunScript(Me, "ShowError('Warning','Loading Error in LoadGrid Function');", True)
         End Try
     End Sub
 

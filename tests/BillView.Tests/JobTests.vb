@@ -24,7 +24,7 @@ Public Class JobTests
         Dim grid As String = Regex.Replace(b.Html, ">\s+<", "><")
         Assert.Contains("<td>1</td><td>ZA00000001</td><td>Mary Jones</td><td>Op</td><td>TS1</td><td>10/03/2001</td><td>Dr Ann Lee</td>", grid)
         Assert.Contains("<td>3</td><td>ZA00000002</td>", grid)
-        Assert.Contains(">1,234.50</td>", b.Html)
+        Assert.Contains(">1.234,50</td>", b.Html)
         Assert.Equal("Previous Bill From 10/03/2001 to 11/03/2001", b.Fields()("hdnBanner"))
 
         b.Search("10/03/2001", "11/03/2001", "txtSearchPatientID", "ZA00000001")
