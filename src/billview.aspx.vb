@@ -189,7 +189,7 @@ Partial Public Class BillView
                         RunScript("$('#txtSearchPatientID').val('" & HttpUtility.JavaScriptStringEncode(txtSearchPatientID.Value) & "');$('#txtSearchPatientID').attr('readonly',true);", True)
                         ' ModuleType is either "All" or codes joined by "~", the same form
                         ' LoadGrid builds from the check boxes.
-                        sModules = sModuleType.Split(CChar("~"))
+                        sModules = sModuleType.Split("~"c)
                         If sModules(0) <> "All" Then
                             sModule = sModuleType
                             If Array.IndexOf(sModules, "O") < 0 Then
@@ -329,16 +329,16 @@ Partial Public Class BillView
                     ' The serial number is the row position, starting at 1, not a value from the
                     ' data.
                     sb.AppendLine("<td>" & CStr(i + 1) & "</td>")
-                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("PT_NO")) = True, "", HttpUtility.HtmlEncode(CType(dt.Rows(i).Item("PT_NO").ToString(), String))) & "</td>")
+                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("PT_NO")) = True, "", HttpUtility.HtmlEncode(dt.Rows(i).Item("PT_NO").ToString())) & "</td>")
                     ' Names are put into proper case first and then HTML-encoded before they go
                     ' into the markup.
-                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("PTC_PTNAME")) = True, "", HttpUtility.HtmlEncode(StrConv(CType(dt.Rows(i).Item("PTC_PTNAME").ToString(), String), VbStrConv.ProperCase))) & "</td>")
-                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("MODULES")) = True, "", HttpUtility.HtmlEncode(StrConv(CType(dt.Rows(i).Item("MODULES").ToString(), String), VbStrConv.ProperCase))) & "</td>")
-                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("OP_NO")) = True, "", HttpUtility.HtmlEncode(CType(dt.Rows(i).Item("OP_NO").ToString(), String))) & "</td>")
-                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("OPD_DATE")) = True, "", _genFun.GetDateString(CDate(CType(dt.Rows(i).Item("OPD_DATE").ToString(), String)), "dd/MM/yyyy")) & "</td>")
-                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("DOC_NAME")) = True, "", HttpUtility.HtmlEncode(StrConv(CType(dt.Rows(i).Item("DOC_NAME").ToString(), String), VbStrConv.ProperCase))) & "</td>")
-                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("CUC_NAME")) = True, "", HttpUtility.HtmlEncode(StrConv(CType(dt.Rows(i).Item("CUC_NAME").ToString(), String), VbStrConv.ProperCase))) & "</td>")
-                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("INC_DESC")) = True, "", HttpUtility.HtmlEncode(StrConv(CType(dt.Rows(i).Item("INC_DESC").ToString(), String), VbStrConv.ProperCase))) & "</td>")
+                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("PTC_PTNAME")) = True, "", HttpUtility.HtmlEncode(StrConv(dt.Rows(i).Item("PTC_PTNAME").ToString(), VbStrConv.ProperCase))) & "</td>")
+                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("MODULES")) = True, "", HttpUtility.HtmlEncode(StrConv(dt.Rows(i).Item("MODULES").ToString(), VbStrConv.ProperCase))) & "</td>")
+                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("OP_NO")) = True, "", HttpUtility.HtmlEncode(dt.Rows(i).Item("OP_NO").ToString())) & "</td>")
+                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("OPD_DATE")) = True, "", _genFun.GetDateString(CDate(dt.Rows(i).Item("OPD_DATE").ToString()), "dd/MM/yyyy")) & "</td>")
+                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("DOC_NAME")) = True, "", HttpUtility.HtmlEncode(StrConv(dt.Rows(i).Item("DOC_NAME").ToString(), VbStrConv.ProperCase))) & "</td>")
+                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("CUC_NAME")) = True, "", HttpUtility.HtmlEncode(StrConv(dt.Rows(i).Item("CUC_NAME").ToString(), VbStrConv.ProperCase))) & "</td>")
+                    sb.AppendLine("<td>" & IIf(IsDBNull(dt.Rows(i).Item("INC_DESC")) = True, "", HttpUtility.HtmlEncode(StrConv(dt.Rows(i).Item("INC_DESC").ToString(), VbStrConv.ProperCase))) & "</td>")
                     ' Val reads the text with "." as the decimal point whatever the culture, so the
                     ' amount is written with the invariant culture. FormatNumber then applies
                     ' iHosDec digits.
